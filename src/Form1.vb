@@ -73,6 +73,7 @@ Public Class Form1
                         Show()
                         MessageBox.Show("ブックマークの作られているタイトルはありません。" & Environment.NewLine & "「ＯＫ」をクリックするとプログラムは終了します。", "ブックマークの作られているタイトルはありません", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Close()
+                        Exit Sub
                     End If
                 End If
             Case "V"
@@ -440,8 +441,8 @@ Public Class Form1
                     End If
                 Next n1
                 file_Data = file_Data & "</bookmarkSet>"
-                '漢字コード指定では必ずBOMが入ってしまうので、AMISに読み込まれないB６０６を引き起こす
-                My.Computer.FileSystem.WriteAllText(strBookmarkFolder & "\" & strBmkFileName, file_Data, False, System.Text.Encoding.UTF8)
+                'BOMが入るとAMISに読み込まれないB６０６を引き起こすので、BOMなしのUTF-8で書く
+                My.Computer.FileSystem.WriteAllText(strBookmarkFolder & "\" & strBmkFileName, file_Data, False, New System.Text.UTF8Encoding(False))
 
                 flag変更保存 = True
                 MessageBox.Show("ブックマークの変更を保存しました。", "ブックマーク変更の保存", MessageBoxButtons.OK, MessageBoxIcon.Information)
