@@ -52,7 +52,7 @@ Public Class Form1
         Dim n As Integer            'Daisyタイトルの番号
         '変数定義
         Dim OSVerInfo As String = My.Computer.Info.OSFullName   'OSバージョン
-        Dim UserName As String = My.User.Name                   'User名
+        Dim UserName As String = Environment.UserName           'User名
         intCount = 0
         Text = "AMIS_Bookmark_Remover " & My.Application.Info.Version.ToString.Substring(0, 5) & " -- AMISのブックマーク削除"
         'AMISのフォルダーを開き、データの入ったファイルを探す。
@@ -138,6 +138,7 @@ Public Class Form1
         Bookmark_FileName = ""
         FileCount = 0
         intCount = 0
+        If Not My.Computer.FileSystem.DirectoryExists(strBookmarkFolder) Then Exit Sub
         Dim dirc As IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(strBookmarkFolder)
         Dim fileC() As IO.FileInfo = dirc.GetFiles("*.bmk")
 
@@ -161,9 +162,10 @@ Public Class Form1
                 'ブックマークの開始まで取り出す。
                 intPosition = MultiIndex(strReadText, arrayTag)
                 If intPosition >= 0 Then
-                    ' Everything before the first bookmark tag is kept as the header. Saving
-                    ' writes the header, then the kept chunks unchanged, then "</bookmarkSet>", so
-                    ' chunks must stay exactly as read.
+                    ' Everything before the first bookmark tag is kept as the header, and a chunk
+                    ' whose book is not found is added to it below. Saving writes the header, then
+                    ' the kept chunks unchanged, then "</bookmarkSet>", so chunks must stay exactly
+                    ' as read.
                     BmkFileData(FileCount).BmkData0 = strReadText.Substring(0, intPosition)
                     strReadText = strReadText.Substring(intPosition)
                     'ブックマークを１個づつ取り出して、ブックマークリスト作成
@@ -199,6 +201,8 @@ Public Class Form1
                             BookMarkData(intCount).bmkProjFolder = NCC_FileName
                             BookMarkData(intCount).bmkDeleteFlag = "0"c
                             intCount = intCount + 1
+                        Else
+                            BmkFileData(FileCount).BmkData0 = BmkFileData(FileCount).BmkData0 & strBmkData0
                         End If
                         Select Case intPosition
                             Case Is < 0
@@ -265,6 +269,7 @@ Public Class Form1
                         strTitle = strText_j.Substring(value + 7, value2 - value - 7)
                         strTitle = func数値文字参照復元(strTitle)
                     Catch errorMessage As Exception
+                        flag = False
                         MessageBox.Show("プロジェクトのncc.htmlファイルにエラーがあります！！プログラムを終了します。" & Environment.NewLine + Environment.NewLine & "プロジェクト・フォルダ名：" & strFolder,
                                         "プロジェクトのncc.htmlファイルにエラーがあります！！", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Close()
@@ -301,6 +306,7 @@ Public Class Form1
                             strTitle = strText_j.Substring(value + 10, value2 - value - 10)
                             strTitle = func数値文字参照復元(strTitle)
                         Catch errorMessage As Exception
+                            flag = False
                             MessageBox.Show("プロジェクトのopfファイルにエラーがあります！！プログラムを終了します。" & Environment.NewLine + Environment.NewLine & "プロジェクト・フォルダ名：" & strFolder,
                                             "プロジェクトのopfファイルにエラーがあります！！", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Close()
@@ -319,6 +325,7 @@ Public Class Form1
             strBookMark = func数値文字参照復元(strBookMark)
 
         Catch errorMessage As Exception
+            flag = False
             MessageBox.Show("ブックマークデータのフォーマットにエラーがあります！！プログラムを終了します。" & Environment.NewLine & Environment.NewLine & "ブックマークのファイル名：" & strFileName,
                             "ブックマークデータのフォーマットにエラーがあります！！", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Close()

@@ -14,6 +14,7 @@ Public Class Form1Tests
     Private ReadOnly shown As New List(Of String)
     Private ReadOnly answerer As New Timer With {.Interval = 20}
     Private answer As DialogResult = DialogResult.OK
+    Private ReadOnly principal As Security.Principal.IPrincipal = Threading.Thread.CurrentPrincipal
     Private form As Form1
 
     Public Sub New()
@@ -32,6 +33,7 @@ Public Class Form1Tests
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
         answerer.Dispose()
         RemoveHandler Application.ThreadException, AddressOf KeepException
+        Threading.Thread.CurrentPrincipal = principal
         Environment.SetEnvironmentVariable("AMIS_WINDOWS", Nothing)
         Environment.CurrentDirectory = Path.GetTempPath()
         Directory.Delete(drive, True)
@@ -90,12 +92,12 @@ Public Class Form1Tests
         Return String.Concat(New Button() {form.Button全部選ぶ, form.Button取り消し, form.Button消す, form.Button元に戻す, form.Button保存, form.Button終了}.Select(Function(b) If(b.Enabled, "1", "0")))
     End Function
 
-    ''' <summary>Three bookmarks of book b1 in a.bmk, one of b2 in b.bmk.</summary>
+    ''' <summary>Three bookmarks of book b1 and one of a missing book in a.bmk, one of b2 in b.bmk.</summary>
     Private Function StartOnTwoBooks() As String
         WriteNccBook("b1", "本")
         WriteNccBook("b2", "本2")
         WriteBmk("b.bmk", Mark("b2", "他"))
-        Dim text As String = WriteBmk("a.bmk", Mark("b1", "一"), Mark("b1", "二"), Mark("b1", "三"))
+        Dim text As String = WriteBmk("a.bmk", Mark("b1", "一"), Mark("gone", "消"), Mark("b1", "二"), Mark("b1", "三"))
         Start()
         Pick("a.bmk")
         Return text
@@ -117,9 +119,11 @@ Public Class Form1Tests
         Assert.Equal("000001", Enabled())
     End Sub
 
-    <Fact>
-    Public Sub Start_WithNoBmkFiles_SaysSoAndCloses()
-        Directory.CreateDirectory(BmkFolder)
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Start_WithNoBmkFiles_SaysSoAndCloses(folderExists As Boolean)
+        If folderExists Then Directory.CreateDirectory(BmkFolder)
 
         Start()
 
@@ -130,7 +134,9 @@ Public Class Form1Tests
     <Fact>
     Public Sub StartOnXp_UsesPerUserFolderWhenAllUsersIsMissing()
         Environment.SetEnvironmentVariable("AMIS_WINDOWS", "XP")
-        Dim userFolder As String = "C:/Documents and Settings/" & New ApplicationServices.User().Name & "/Application Data/AMIS/settings/bmk"
+        ' As on Windows, My.User.Name is then host\user, which is not the folder's name.
+        Threading.Thread.CurrentPrincipal = New Security.Principal.WindowsPrincipal(Security.Principal.WindowsIdentity.GetCurrent())
+        Dim userFolder As String = "C:/Documents and Settings/" & Environment.UserName & "/Application Data/AMIS/settings/bmk"
         WriteNccBook("b1", "本")
         WriteText(userFolder & "/a.bmk", Header & Mark("b1", "一") & "</bookmarkSet>")
 
@@ -221,7 +227,7 @@ Public Class Form1Tests
 
         Click(form.Button保存)
 
-        Dim expected As String = Header & Mark("b1", "一") & Mark("b1", "三") & "</bookmarkSet>"
+        Dim expected As String = Header & Mark("gone", "消") & Mark("b1", "一") & Mark("b1", "三") & "</bookmarkSet>"
         Assert.Equal(New UTF8Encoding(False).GetBytes(expected), File.ReadAllBytes(BmkFolder & "/a.bmk"))
         Assert.Equal(other, File.ReadAllBytes(BmkFolder & "/b.bmk"))
         Assert.Equal({"ブックマークの削除", "ブックマーク変更の保存"}, shown)
