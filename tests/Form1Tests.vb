@@ -120,9 +120,11 @@ Public Class Form1Tests
     End Sub
 
     <Theory>
-    <InlineData(True)>
-    <InlineData(False)>
-    Public Sub Start_WithNoBmkFiles_SaysSoAndCloses(folderExists As Boolean)
+    <InlineData("7", True)>
+    <InlineData("7", False)>
+    <InlineData("XP", False)>
+    Public Sub Start_WithNoBmkFiles_SaysSoAndClosesWithoutException(windows As String, folderExists As Boolean)
+        Environment.SetEnvironmentVariable("AMIS_WINDOWS", windows)
         If folderExists Then Directory.CreateDirectory(BmkFolder)
 
         Start()
@@ -143,16 +145,6 @@ Public Class Form1Tests
         Start()
 
         Assert.Equal("本", form.ListView1.Items.Cast(Of ListViewItem)().Single().Text)
-    End Sub
-
-    <Fact>
-    Public Sub StartOnXp_WithNeitherFolder_SaysSoAndClosesWithoutException()
-        Environment.SetEnvironmentVariable("AMIS_WINDOWS", "XP")
-
-        Start()
-
-        Assert.Equal({"ブックマークの作られているタイトルはありません"}, shown)
-        Assert.True(form.IsDisposed)
     End Sub
 
     <Fact>
