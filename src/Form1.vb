@@ -33,7 +33,7 @@ Public Class Form1
     Private intTitleNumber As Integer       'ブックマークを作ってあるタイトル数
     Private intBookMarkNumber As Integer    'ブックマーク数
     Private Bookmark() As String
-    Private strBmkData0 As String
+    Private strBmkData As String
     ''' <summary>
     ''' Matches a bare "&lt;bookmark&gt;" tag and one with attributes, but not
     ''' "&lt;bookmarkSet&gt;".
@@ -129,13 +129,13 @@ Public Class Form1
         Dim intPosition As Integer
         Dim FileCount As Integer
         Dim file_Entry As IO.FileInfo
-        Dim NCC_FileName As String
-        Dim OPF_FileName As String
-        Dim Bookmark_FileName As String
+        Dim strProjFolder As String
+        Dim strBookmarkText As String
+        Dim strTitle As String
         Dim strReadText As String
-        NCC_FileName = ""
-        OPF_FileName = ""
-        Bookmark_FileName = ""
+        strProjFolder = ""
+        strBookmarkText = ""
+        strTitle = ""
         FileCount = 0
         intCount = 0
         If Not My.Computer.FileSystem.DirectoryExists(strBookmarkFolder) Then Exit Sub
@@ -175,18 +175,15 @@ Public Class Form1
                         ' tag up to the next one.
                         intPosition = MultiIndex(strReadText, arrayTag, 1)
                         If intPosition >= 0 Then
-                            strBmkData0 = strReadText.Substring(0, intPosition)
+                            strBmkData = strReadText.Substring(0, intPosition)
                             strReadText = strReadText.Substring(intPosition)
                         Else
-                            strBmkData0 = strReadText
+                            strBmkData = strReadText
                             strReadText = ""
                         End If
                         'Daisyのタイトルとフォルダを読み込む。
                         Dim blnFlag As Boolean
-                        ' The third argument receives the book title, the fourth the bookmark text
-                        ' and the fifth the project folder. The lines below store them in
-                        ' bmkTitle, bmkText and bmkProjFolder.
-                        subGetTitleAndFolder(strBmkData0, file_Entry.Name, Bookmark_FileName, OPF_FileName, NCC_FileName, blnFlag)
+                        subGetTitleAndFolder(strBmkData, file_Entry.Name, strTitle, strBookmarkText, strProjFolder, blnFlag)
                         '読み込みチェックＯＫならブックマークデータにセット
                         If blnFlag Then
                             ' The array starts with 50 slots (0 to intMaxBmkNumber). Past that it
@@ -194,15 +191,15 @@ Public Class Form1
                             If intCount > intMaxBmkNumber Then
                                 ReDim Preserve BookMarkData(intCount) '値を保存しつつ、配列のサイズを（intCount+1）要素に変更
                             End If
-                            BookMarkData(intCount).bmkData = strBmkData0
-                            BookMarkData(intCount).bmkText = OPF_FileName
-                            BookMarkData(intCount).bmkTitle = Bookmark_FileName
+                            BookMarkData(intCount).bmkData = strBmkData
+                            BookMarkData(intCount).bmkText = strBookmarkText
+                            BookMarkData(intCount).bmkTitle = strTitle
                             BookMarkData(intCount).bmkFileName = file_Entry.Name
-                            BookMarkData(intCount).bmkProjFolder = NCC_FileName
+                            BookMarkData(intCount).bmkProjFolder = strProjFolder
                             BookMarkData(intCount).bmkDeleteFlag = "0"c
                             intCount = intCount + 1
                         Else
-                            BmkFileData(FileCount).BmkData0 = BmkFileData(FileCount).BmkData0 & strBmkData0
+                            BmkFileData(FileCount).BmkData0 = BmkFileData(FileCount).BmkData0 & strBmkData
                         End If
                         Select Case intPosition
                             Case Is < 0
