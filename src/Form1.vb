@@ -219,9 +219,9 @@ Public Class Form1
         ByRef flag As Boolean)
         Dim value As Integer
         Dim value2 As Integer
-        Dim SEARCH1() As String = {"""", "'"}
-        Dim SEARCH5() As String = {"<dc:title>", "<dc:Title>"}
-        Dim SEARCH6() As String = {"</dc:title>", "</dc:Title>"}
+        Dim arrayQuote() As String = {"""", "'"}
+        Dim arrayTitleTag() As String = {"<dc:title>", "<dc:Title>"}
+        Dim arrayTitleEndTag() As String = {"</dc:title>", "</dc:Title>"}
 
         Dim file_Entry As IO.FileInfo
         Dim opfFi() As IO.FileInfo
@@ -253,7 +253,7 @@ Public Class Form1
                         ' value + 10 skips the 9 characters of "encoding=" and the opening quote.
                         ' The name ends at the next quote of either kind. Example:
                         ' encoding="utf-8" gives "utf-8".
-                        value2 = MultiIndex(strText_j, SEARCH1, value + 10)
+                        value2 = MultiIndex(strText_j, arrayQuote, value + 10)
                         strCode = strText_j.Substring(value + 10, value2 - value - 10)
 
                         'ファイル全体を読み込み
@@ -288,16 +288,16 @@ Public Class Form1
 
                             'エンコード方式の取得
                             value = strText_j.IndexOf("encoding=")
-                            value2 = MultiIndex(strText_j, SEARCH1, value + 10)
+                            value2 = MultiIndex(strText_j, arrayQuote, value + 10)
                             strCode = strText_j.Substring(value + 10, value2 - value - 10)
 
                             'ファイル全体を読み込み
                             strText_j = My.Computer.FileSystem.ReadAllText(file_Entry.FullName, System.Text.Encoding.GetEncoding(strCode))
                             'タイトル項目を求める
-                            value = MultiIndex(strText_j, SEARCH5)
+                            value = MultiIndex(strText_j, arrayTitleTag)
                             'タイトルを求める
-                            value2 = MultiIndex(strText_j, SEARCH6, value + 7)
-                            ' 10 is the length of "<dc:title>", and both spellings in SEARCH5 have
+                            value2 = MultiIndex(strText_j, arrayTitleEndTag, value + 7)
+                            ' 10 is the length of "<dc:title>", and both spellings in arrayTitleTag have
                             ' this length. The closing tag is searched from value + 7, which still
                             ' lies before it.
                             strTitle = strText_j.Substring(value + 10, value2 - value - 10)
@@ -568,26 +568,26 @@ Public Class Form1
     ''' ";". Each "&amp;#" must be followed by a ";".
     ''' </summary>
     Private Function func数値文字参照復元(ByVal strInText As String) As String
-        Dim n1 As Integer
-        Dim v1 As Integer
-        Dim v2 As Integer
-        Dim Text1 As String
-        Dim strTmp As String = ""
+        Dim intStart As Integer
+        Dim intCode As Integer
+        Dim intEnd As Integer
+        Dim strNumber As String
+        Dim strResult As String = ""
 
-        n1 = strInText.IndexOf("&#")
-        While Not n1 < 0
-            v2 = strInText.IndexOf(";", n1)
-            Text1 = strInText.Substring(n1 + 2, v2 - n1 - 2)
-            If Integer.TryParse(Text1, v1) Then
-                strTmp = strTmp & strInText.Substring(0, n1) & ChrW(v1)
+        intStart = strInText.IndexOf("&#")
+        While Not intStart < 0
+            intEnd = strInText.IndexOf(";", intStart)
+            strNumber = strInText.Substring(intStart + 2, intEnd - intStart - 2)
+            If Integer.TryParse(strNumber, intCode) Then
+                strResult = strResult & strInText.Substring(0, intStart) & ChrW(intCode)
             Else
-                strTmp = strTmp & strInText.Substring(0, v2 + 1)
+                strResult = strResult & strInText.Substring(0, intEnd + 1)
             End If
-            strInText = strInText.Substring(v2 + 1)
-            n1 = strInText.IndexOf("&#")
+            strInText = strInText.Substring(intEnd + 1)
+            intStart = strInText.IndexOf("&#")
         End While
-        strTmp = strTmp & strInText
-        Return strTmp
+        strResult = strResult & strInText
+        Return strResult
     End Function
     ''' <summary>
     ''' Returns the earliest position at or after startindex of any of the search strings, or -1 if
@@ -596,18 +596,18 @@ Public Class Form1
     ''' the text is cut to 14 characters, and "&lt;bookmark " is then found at 2, so 2 is returned.
     ''' </summary>
     Private Function MultiIndex(ByVal strText As String, ByVal strSearchText() As String, Optional startindex As Integer = 0) As Integer
-        Dim xd As Integer
-        Dim ti As Integer = -1
-        For Each SearchText0 As String In strSearchText
-            xd = strText.IndexOf(SearchText0, startindex)
-            Select Case xd
+        Dim intPosition As Integer
+        Dim intFirst As Integer = -1
+        For Each strSearch As String In strSearchText
+            intPosition = strText.IndexOf(strSearch, startindex)
+            Select Case intPosition
                 Case 0
-                    ti = 0
+                    intFirst = 0
                     Exit For
                 Case Is > 0
-                    ti = xd : strText = strText.Substring(0, xd)
+                    intFirst = intPosition : strText = strText.Substring(0, intPosition)
             End Select
         Next
-        Return ti
+        Return intFirst
     End Function
 End Class
