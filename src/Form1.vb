@@ -32,7 +32,6 @@ Public Class Form1
     Private intBmkFileNumber As Integer     'ブックマークファイル数
     Private intTitleNumber As Integer       'ブックマークを作ってあるタイトル数
     Private intBookMarkNumber As Integer    'ブックマーク数
-    Private Bookmark() As String
     Private strBmkData As String
     ''' <summary>
     ''' Matches a bare "&lt;bookmark&gt;" tag and one with attributes, but not
@@ -46,14 +45,12 @@ Public Class Form1
     Private flag変更保存 As Boolean = True
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim intCount As Integer     'ブックマーク総数
         Dim intN2 As Integer        'ブックマーク番号
         Dim itm As ListViewItem     'ListViewのアイテム
         Dim n As Integer            'Daisyタイトルの番号
         '変数定義
         Dim OSVerInfo As String = My.Computer.Info.OSFullName   'OSバージョン
         Dim UserName As String = Environment.UserName           'User名
-        intCount = 0
         Text = "AMIS_Bookmark_Remover " & My.Application.Info.Version.ToString.Substring(0, 5) & " -- AMISのブックマーク削除"
         'AMISのフォルダーを開き、データの入ったファイルを探す。
         Dim WindowsTitle As String = OSVerInfo.Substring(18, 1)
@@ -125,7 +122,6 @@ Public Class Form1
         Button終了.Enabled = True
     End Sub
     Private Sub subブックマークチェック(ByRef intCount As Integer)
-        Dim NCC_File As Boolean
         Dim intPosition As Integer
         Dim FileCount As Integer
         Dim file_Entry As IO.FileInfo
