@@ -65,13 +65,6 @@ Public Class Form1
                 If Not My.Computer.FileSystem.DirectoryExists(strBookmarkFolder) Then
                     'Windows XPの場合、個人設定：C:\Documents and Settings\ユーザ名\Application Data\AMIS\settings\bmk"
                     strBookmarkFolder = "C:\Documents and Settings\" & UserName & "\Application Data\AMIS\settings\bmk"
-                    If Not My.Computer.FileSystem.DirectoryExists(strBookmarkFolder) Then
-                        ' The form is shown first so the message box appears over it.
-                        Show()
-                        MessageBox.Show("ブックマークの作られているタイトルはありません。" & Environment.NewLine & "「ＯＫ」をクリックするとプログラムは終了します。", "ブックマークの作られているタイトルはありません", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Close()
-                        Exit Sub
-                    End If
                 End If
             Case "V"
                 'Windows Vistaの場合、全体設定：C:\ProgramData\AMIS\settings\bmk
